@@ -1,0 +1,63 @@
+namespace DataTier
+{
+	using System;
+	using System.Text.RegularExpressions;
+	using MapSuite;
+	using MapSuite.Annotations;
+	using MapSuite.BaseMapDocument;
+	using MapSuite.MapResources;
+	using MapSuite.MapDocument;
+	using MapSuite.RasterLayers;
+	using MapSuite.RouteMeasures;
+	using MapSuite.ShapeFileLayers;
+	using MapSuite.WRenderers;
+	using MapSuite.WebShapeFile;
+
+	public class SpatialObjectFactory
+	{
+		private static Regex mregRings = new Regex(";");
+		private static Regex mregComma = new Regex(",");
+
+		private SpatialObjectFactory()
+		{
+		}
+
+		/// <summary>
+		/// Get an instance of a shape derived from MapSuite.BaseMapShape based on 
+		/// the data in the coordinates string.
+		/// </summary>
+		public static ISpatialObject GetSpatialObject(string coordinates)
+		{
+			// Strings shorter than five characters are rejected before any splitting, so a single
+			// point needs at least "x,y" plus more digits.
+			int mystringLen = coordinates.Length;
+
+			if(mystringLen < 5)
+				throw(new FormatException("Coordinate string is invalid!"));
+
+			// A trailing ";;" is stripped so the split below does not yield an empty final ring.
+			if(coordinates.Substring(mystringLen - 2, 2) == ";;"){
+				coordinates = coordinates.Substring(0, mystringLen - 2);
+			}
+
+			// Only the first ring is used; any further rings after ';' are ignored.
+			string[] points = mregRings.Split(coordinates);
+			string[] test = mregComma.Split(points[0]);
+			if((test.Length % 2) != 0)
+			{
+				throw(new FormatException("Coordinate string containes an odd number of points"));
+			}
+
+			// Exactly two values make a point; four or more make a polygon.
+			if(test.Length == 2)
+			{
+                return new Point(test);
+			}
+			else
+			{
+                return new DataTier.Polygon (test);
+			}
+		}
+	
+	}
+}
