@@ -3,15 +3,6 @@ namespace DataTier
 	using System;
 	using System.Text.RegularExpressions;
 	using MapSuite;
-	using MapSuite.Annotations;
-	using MapSuite.BaseMapDocument;
-	using MapSuite.MapResources;
-	using MapSuite.MapDocument;
-	using MapSuite.RasterLayers;
-	using MapSuite.RouteMeasures;
-	using MapSuite.ShapeFileLayers;
-	using MapSuite.WRenderers;
-	using MapSuite.WebShapeFile;
 
 	public class SpatialObjectFactory
 	{

@@ -136,7 +136,7 @@ namespace DataTier
         #region ISpatialObject Members
         public void AddState(string stateName, int priority, System.Drawing.Color colour)
         {
-          
+            AddState(stateName, priority, colour, 0);
         }
 
         

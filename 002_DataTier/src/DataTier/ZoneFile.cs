@@ -3,7 +3,6 @@ namespace DataTier
     using System.Drawing;
     using System.Drawing.Imaging;
     using MapSuite;
-    using MapSuite.Symbols;
 
     public class ZoneFile : DataTier.FileBase
     {

@@ -1,15 +1,6 @@
 namespace ISPInputs
 {
 	using MapSuite;
-	using MapSuite.Annotations;
-	using MapSuite.BaseMapDocument;
-	using MapSuite.MapResources;
-	using MapSuite.MapDocument;
-	using MapSuite.RasterLayers;
-	using MapSuite.RouteMeasures;
-	using MapSuite.ShapeFileLayers;
-	using MapSuite.WRenderers;
-	using MapSuite.WebShapeFile; 
 
 	using DataTier;
 

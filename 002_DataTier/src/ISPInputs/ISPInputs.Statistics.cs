@@ -4,15 +4,6 @@ namespace ISPInputs
     using System.Collections.Generic;
 
 	using MapSuite;
-	using MapSuite.Annotations;
-	using MapSuite.BaseMapDocument;
-	using MapSuite.MapResources;
-	using MapSuite.MapDocument;
-	using MapSuite.RasterLayers;
-	using MapSuite.RouteMeasures;
-	using MapSuite.ShapeFileLayers;
-	using MapSuite.WRenderers;
-	using MapSuite.WebShapeFile;
 
     using DataTier;
 
@@ -76,15 +67,11 @@ namespace ISPInputs
                     int i1 = (values.Count / 2) - 1;
                     int i2 = (values.Count / 2);
 
-                    // Integer division truncates, so the middle values 3 and 6 give 4 rather than
-                    // 4.5.
-                    return values[i1].Second + (values[i2].Second - values[i1].Second) / 2;
+                    return (values[i1].Second + values[i2].Second) / 2.0;
                 }
                 else
                 {
-                    //Round value 
-                    int i1 = (int)Math.Round((double)values.Count / 2) - 1;
-                    return values[i1].Second;
+                    return values[values.Count / 2].Second;
                 }
             }
         }

@@ -1,6 +1,5 @@
 using System.Collections;
 
-using MapSuite.MapDocument;
 using DataTier;
 
 namespace ISPInputs
