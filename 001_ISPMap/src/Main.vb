@@ -46,7 +46,7 @@ Public Class Main
     ''' <summary>
     ''' Loads a shape or farm file chosen by the user. A cancelled dialog changes nothing.
     ''' </summary>
-    Private Sub LoadRequiredFiles(ByVal enmFileType As ISPInputs.Enums.enmFileOptions)
+    Private Sub LoadRequiredFiles(ByVal enmFileType As Enums.enmFileOptions)
 
         Dim strFileFilter As String
         Dim strTitle As String
@@ -194,7 +194,7 @@ Public Class Main
     ''' Loads one result file of the given type into the map and adds a layer item for it. Parse and
     ''' load failures are caught and shown to the user.
     ''' </summary>
-    Private Sub LoadSlectedSpecificStateFile(ByVal enmFileType As ISPInputs.Enums.enmFileOptions, ByVal e As System.EventArgs)
+    Private Sub LoadSlectedSpecificStateFile(ByVal enmFileType As Enums.enmFileOptions, ByVal e As System.EventArgs)
 
         Dim strFileFilter, strFileName, strTitle As String
         Dim iteration As Integer

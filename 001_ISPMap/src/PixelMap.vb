@@ -197,6 +197,38 @@ Public Class MappingTools
     End Function
 
     ''' <summary>
+    ''' Converts a mapsuite polygon's first ring to an ISPMap polygon.
+    ''' </summary>
+    Public Shared Function ConvertPolygon(ByVal poly As MapSuite.Geometry.Polygon) As ISPMap.Geometry.Polygon
+        If IsNothing(poly) Then Return Nothing
+        Return New Geometry.Polygon(ConvertRing(poly.Parts(0)))
+    End Function
+    ''' <summary>
+    ''' Converts a mapsuite polygon of an exterior ring and a hole to an ISPMap ComplexPolygon.
+    ''' </summary>
+    Public Shared Function ConvertComplexPolygon(ByVal poly As MapSuite.Geometry.Polygon) As ISPMap.Geometry.ComplexPolygon
+        If IsNothing(poly) Then Return Nothing
+        Return New Geometry.ComplexPolygon(ConvertRing(poly.Parts(0)), ConvertRing(poly.Parts(1)))
+    End Function
+    ''' <summary>
+    ''' Closes a mapsuite ring again, undoing ConvertPolygon and ConvertComplexPolygon: a hole gets
+    ''' its dropped first point back (B,C,A gives A,B,C,A), an exterior ring its last (A,B,C gives
+    ''' A,B,C,A).
+    ''' </summary>
+    Private Shared Function ConvertRing(ByVal ring As MapSuite.Geometry.MultiPoint) As Geometry.Point()
+        Dim points As New List(Of Geometry.Point)
+        For Each pnt As MapSuite.Geometry.PointShape In ring.Points
+            points.Add(ConvertPointShape(pnt))
+        Next
+        If ring.RingType = MapSuite.Geometry.RingTypeEnum.Interior Then
+            points.Insert(0, points(points.Count - 1))
+        Else
+            points.Add(points(0))
+        End If
+        Return points.ToArray()
+    End Function
+
+    ''' <summary>
     ''' Uses the same type tests as ConvertToShape. Any other type returns the enum's default value.
     ''' </summary>
     Friend Shared Function ToShapeType(ByVal shape As MapSuite.Geometry.BaseAreaShape) As Enums.EnmShapeType

@@ -23,6 +23,13 @@ Public Class Circle
         Me.New()
         Me.pntPoints = pntPoints
     End Sub
+    ''' <summary>
+    ''' A circle of that centre and radius, given by three points on its circumference.
+    ''' </summary>
+    Public Sub New(ByVal center As Point, ByVal radius As Double)
+        Me.New(New Point() {New Point(center.X, center.Y + radius), New Point(center.X + radius, center.Y), New Point(center.X, center.Y - radius)})
+        Me.pntCenter = center
+    End Sub
 
 
     '**************************************************************
@@ -35,6 +42,11 @@ Public Class Circle
         Set(ByVal Value As Point())
             pntPoints = Value
         End Set
+    End Property
+    Public ReadOnly Property Center() As Point
+        Get
+            Return Me.pntCenter
+        End Get
     End Property
     Public ReadOnly Property Radius() As Double
         Get
