@@ -166,7 +166,7 @@ namespace MapSuite
             }
         }
 
-        private double Scale
+        private double MapScale
         {
             get
             {
@@ -187,7 +187,7 @@ namespace MapSuite
 
         public PointF ToScreen(double x, double y)
         {
-            double scale = Scale;
+            double scale = MapScale;
             PointR centre = Centre;
             return new PointF((float)(ClientSize.Width / 2.0 + (x - centre.X) * scale),
                               (float)(ClientSize.Height / 2.0 - (y - centre.Y) * scale));
@@ -196,7 +196,7 @@ namespace MapSuite
         /// <summary>The map coordinates of a point of the control.</summary>
         public PointR ToWorld(int x, int y)
         {
-            double scale = Scale;
+            double scale = MapScale;
             PointR centre = Centre;
             return new PointR(centre.X + (x - ClientSize.Width / 2.0) / scale,
                               centre.Y - (y - ClientSize.Height / 2.0) / scale);
