@@ -11,34 +11,32 @@ namespace DataTier
     {
         private class State
         {
+            public string Name;
             public int Priority;
             public Color Colour;
             public int TimePeriod;
         }
 
-        private Dictionary<string, State> mStates = new Dictionary<string, State>();
-        private List<string> mNames = new List<string>();
+        private List<State> mStates = new List<State>();
 
         public void Add(string stateName, int priority, Color colour, int timePeriod)
         {
-            mStates.Add(stateName, new State { Priority = priority, Colour = colour, TimePeriod = timePeriod });
-            mNames.Add(stateName);
+            mStates.Add(new State { Name = stateName, Priority = priority, Colour = colour, TimePeriod = timePeriod });
         }
 
         public bool ContainsState(string stateName)
         {
-            return mStates.ContainsKey(stateName);
+            return mStates.Exists(state => state.Name == stateName);
         }
 
         public void Remove(string stateName)
         {
-            if (mStates.Remove(stateName))
-                mNames.Remove(stateName);
+            mStates.RemoveAll(state => state.Name == stateName);
         }
 
         public string[] GetStates()
         {
-            return mNames.ToArray();
+            return mStates.ConvertAll(state => state.Name).ToArray();
         }
 
         /// <summary>
@@ -49,9 +47,8 @@ namespace DataTier
         public int GetHighestPriorityState(int currentTimePeriod, ref Color colour)
         {
             State highest = null;
-            foreach (string name in mNames)
+            foreach (State state in mStates)
             {
-                State state = mStates[name];
                 if (state.TimePeriod <= currentTimePeriod && (highest == null || state.Priority > highest.Priority))
                     highest = state;
             }
