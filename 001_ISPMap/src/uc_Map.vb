@@ -360,8 +360,11 @@ Public Class uc_Map
             If farm.GetSABaseMapShape().Symbols.Count > 0 Then shown.Add(farm.Key)
         Next
         Return Array.FindAll(mFarmFile.GetAllFarms(), _
-            Function(farm) (Not onlyShown OrElse shown.Contains(farm.Key)) AndAlso _
-                MappingTools.PointIsWithinExtent(New Geometry.Point(farm.ISpatialObject.GetCentriod().X, farm.ISpatialObject.GetCentriod().Y), extent))
+            Function(farm)
+                If onlyShown AndAlso Not shown.Contains(farm.Key) Then Return False
+                Dim centre As DataTier.Point = farm.ISpatialObject.GetCentriod()
+                Return MappingTools.PointIsWithinExtent(New Geometry.Point(centre.X, centre.Y), extent)
+            End Function)
     End Function
 
     Private Shared Sub ShowFarmInformation(ByVal farms() As DataTier.Farm)
