@@ -254,7 +254,6 @@ Public Class Main
                         lnkDetectionFile.Enabled = True
                         lnkInfectionFile.Enabled = True
                         lnkVacinationFile.Enabled = True
-                        tbxIteration.Text = "1"
 
                         'open depopulated state file
                         'display color depopulated farm as green on the map

@@ -38,6 +38,30 @@ Friend Module ExampleFiles
     End Sub
 
     ''' <summary>
+    ''' Runs the action on the first open form that find picks, once it shows. A handler that opens
+    ''' a modal dialog waits in the dialog until the action closes it.
+    ''' </summary>
+    Public Sub WhenShown(ByVal find As Func(Of Form, Boolean), ByVal action As Action(Of Form))
+        Dim timer As New System.Windows.Forms.Timer()
+        timer.Interval = 50
+        AddHandler timer.Tick, Sub()
+                                   Dim shown As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(find)
+                                   If shown Is Nothing Then Return
+                                   timer.Dispose()
+                                   action(shown)
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Picks the example file of that name in the next file dialog that the handler opens.
+    ''' </summary>
+    Public Sub ChooseInFileDialog(ByVal main As ISPMap.Main, ByVal name As String)
+        main.OpenFileDialog.FileName = Path(name)
+        WhenShown(Function(f) f.Text = main.OpenFileDialog.Title, Sub(f) f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick())
+    End Sub
+
+    ''' <summary>
     ''' Drops the state files of the window, so that the next test starts with no farm in a state.
     ''' </summary>
     Public Sub Close(ByVal main As ISPMap.Main)

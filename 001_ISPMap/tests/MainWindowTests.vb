@@ -122,6 +122,28 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub ReloadingTheInfectionFileKeepsTheChosenIteration()
+        Dim main As ISPMap.Main = ExampleFiles.OpenMainWithInfection()
+        ExampleFiles.WhenShown(Function(f) TypeOf f Is ISPMap.StatisticsForm,
+                               Sub(f)
+                                   Dim statistics As ISPMap.StatisticsForm = DirectCast(f, ISPMap.StatisticsForm)
+                                   statistics.lvwIterations.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "3").Selected = True
+                                   statistics.btnSelectIteration.PerformClick()
+                               End Sub)
+        GetType(ISPMap.Main).GetMethod("lnkAnalyseIterations_LinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, New Object() {main, New LinkLabelLinkClickedEventArgs(Nothing)})
+        Assert.Equal("3", main.tbxIteration.Text)
+
+        ExampleFiles.ChooseInFileDialog(main, "infected.txt")
+        Click(main, "lnkInfectionFile_Click")
+        Assert.Equal("3", main.tbxIteration.Text)
+        ExampleFiles.ChooseInFileDialog(main, "detected.txt")
+        Click(main, "lnkDetectionFile_Click")
+        main.tbrTimePeriod.Value = 4
+        Assert.True(ExampleFiles.IsFilled(ExampleFiles.StateSymbol(main, 1), Color.Blue))
+        ExampleFiles.Close(main)
+    End Sub
+
+    <Fact>
     Public Sub SearchPlotsAFarmAndClearEmptiesTheSearch()
         Dim main As ISPMap.Main = ExampleFiles.OpenMainWithInfection()
         main.tbxFindFarm.Text = "6"
