@@ -10,7 +10,6 @@ namespace DataTier
     public class IterationCollection
     {
         private Dictionary<int, SortedList> mIterations = new Dictionary<int, SortedList>();
-        private Hashtable mSourceStateNames = new Hashtable();
 
         /// <summary>
         /// A farm id already recorded at that time step of that iteration is not added again, so
@@ -35,12 +34,11 @@ namespace DataTier
         }
 
         /// <summary>
-        /// Also keeps the name of the state that the farm came from.
+        /// The name of the state that the farm came from is not kept: nothing reads it.
         /// </summary>
         public void Add(int iteration, int timeStep, int farmId, string sourceStateName)
         {
             Add(iteration, timeStep, farmId);
-            mSourceStateNames[iteration + " " + timeStep + " " + farmId] = sourceStateName;
         }
 
         /// <summary>
