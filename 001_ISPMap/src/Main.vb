@@ -476,7 +476,8 @@ Public Class Main
         End If
 
         ' A fresh form each time makes SelectedIteration and SelectedFiles start over on the next
-        ' opening.
+        ' opening; the closed one is released first.
+        statisticsForm.Dispose()
         statisticsForm = New StatisticsForm
     End Sub
 
@@ -495,10 +496,9 @@ Public Class Main
     End Sub
 
     Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
-        ' Only empty text is skipped. Any other text must parse as Int32, or Convert.ToInt32
-        ' throws.
-        If tbxFindFarm.TextLength <> 0 Then
-            Dim id As Integer = Convert.ToInt32(tbxFindFarm.Text)
+        ' Empty text, and text that is not a whole number, plots nothing.
+        Dim id As Integer
+        If tbxFindFarm.TextLength <> 0 AndAlso Integer.TryParse(tbxFindFarm.Text, id) Then
             Uc_Map1.PlotFarm(id)
         End If
     End Sub

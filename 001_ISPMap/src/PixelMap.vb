@@ -499,17 +499,18 @@ Public Class PixelMap
     '''  reference is returned.</remarks>
     Private Function ConvertToByte(ByVal strFilename As String) As Byte()
         Try
-            Dim fsstream As FileStream = System.IO.File.OpenRead(strFilename)
-            ' A byte array cannot exceed Integer.MaxValue elements. Larger files throw here, the
-            ' exception is trapped below, and Nothing is returned.
-            If fsstream.Length > Integer.MaxValue Then
-                Throw New ApplicationException("Can't read file: File size is to big: " & fsstream.Length.ToString)
-            End If
-            Dim intfssize As Integer = CInt(fsstream.Length)
-            Dim bytBuffer(intfssize - 1) As Byte
-            fsstream.Read(bytBuffer, 0, intfssize)
-            fsstream.Close()
-            Return bytBuffer
+            Using fsstream As FileStream = System.IO.File.OpenRead(strFilename)
+                ' A byte array cannot exceed Integer.MaxValue elements. Larger files throw here, the
+                ' exception is trapped below, and Nothing is returned.
+                If fsstream.Length > Integer.MaxValue Then
+                    Throw New ApplicationException("Can't read file: File size is to big: " & fsstream.Length.ToString)
+                End If
+                Dim intfssize As Integer = CInt(fsstream.Length)
+                Dim bytBuffer(intfssize - 1) As Byte
+                fsstream.Read(bytBuffer, 0, intfssize)
+                fsstream.Close()
+                Return bytBuffer
+            End Using
         Catch ex As Exception
             ' Every failure, including a missing file, ends up here and the function returns
             ' Nothing.
@@ -533,9 +534,10 @@ Public Class PixelMap
         End If
         Try
             ' File.Create overwrites an existing file of the same name.
-            Dim fsOutput As FileStream = File.Create(strFileName)
-            fsOutput.Write(bytBuffer, 0, bytBuffer.Length)
-            fsOutput.Close()
+            Using fsOutput As FileStream = File.Create(strFileName)
+                fsOutput.Write(bytBuffer, 0, bytBuffer.Length)
+                fsOutput.Close()
+            End Using
         Catch ex As Exception
             Trace.WriteLine("Exception " & ex.Message & vbCrLf & _
                                  ex.StackTrace, TraceLevel.Error.ToString)

@@ -85,6 +85,8 @@ Public Class StatisticsForm
 
             ' Only runs with a non-negative iteration number can be selected.
             btnSelectIteration.Enabled = pairIterationValue.First >= 0
+        Else
+            btnSelectIteration.Enabled = False
         End If
     End Sub
 
@@ -135,6 +137,8 @@ Public Class StatisticsForm
         Dim iterationValue As Pair(Of Integer, Integer)
 
         lvwIterations.Items.Clear()
+        ' The rebuilt list has no selection, so there is no iteration to select until one is chosen.
+        btnSelectIteration.Enabled = False
         For i As Integer = 0 To iterationValues.Count - 1
             iterationValue = iterationValues.Item(i)
             Dim lvwItemNew As New ListViewItem(iterationValue.First.ToString)

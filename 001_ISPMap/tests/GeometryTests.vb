@@ -24,9 +24,12 @@ Public Class GeometryTests
         Assert.Equal(5, circle.Radius)
         Assert.Equal("1, 1003, 4", circle.ToElementInfo())
         Assert.Equal("10,25, 15,20, 10,15", circle.ToPointData())
+        Dim throughPoints As New Circle(Points(10, 25, 13, 24, 10, 15))
+        Assert.Equal(5, throughPoints.Radius, 9)
+        Assert.True(throughPoints.Center.Equals(New Geometry.Point(10, 20)))
 
         Dim holed As New ComplexPolygon(Points(0, 0, 10, 0, 10, 10, 0, 10, 0, 0), Points(2, 2, 2, 4, 4, 4, 2, 2))
-        Assert.Equal(2004, holed.SDO_GTYPE)
+        Assert.Equal(2003, holed.SDO_GTYPE)
         Assert.Equal("1,1003,1, 11,2003,1", holed.ToElementInfo())
         Assert.Equal("0,0, 10,0, 10,10, 0,10, 0,0,2,2, 2,4, 4,4, 2,2", holed.ToPointData())
         Assert.Equal(4, holed.InteriorPolygon.Points.Length)

@@ -152,6 +152,9 @@ Public Class MainWindowTests
         Assert.Equal(351500, found.Shape.X, 6)
         Click(main, "Button1_Click")
         Assert.Empty(ExampleFiles.Layer(main, "Search").Shapes)
+        main.tbxFindFarm.Text = "six"
+        Click(main, "btnSearch_Click")
+        Assert.Empty(ExampleFiles.Layer(main, "Search").Shapes)
         ExampleFiles.Close(main)
     End Sub
 

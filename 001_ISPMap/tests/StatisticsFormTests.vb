@@ -17,6 +17,11 @@ Public Class StatisticsFormTests
         Dim order As String() = form.lvwIterations.Items.Cast(Of ListViewItem)().Select(Function(item) item.Text).ToArray()
         Assert.Equal(New String() {"3", "1", "2"}, order)
 
+        form.lvwIterations.Items(0).Selected = True
+        form.lbxStatistic.SelectedItem = "Mean"
+        form.btnSelectIteration.PerformClick()
+        Assert.Equal(-1, form.SelectedIteration)
+
         form.lvwIterations.Items(2).Selected = True
         Assert.True(form.btnSelectIteration.Enabled)
         form.btnSelectIteration.PerformClick()

@@ -22,6 +22,11 @@ Public Class Circle
     Public Sub New(ByVal pntPoints() As Point)
         Me.New()
         Me.pntPoints = pntPoints
+        ' The centre is the one point equally far from the three points on the circumference.
+        Dim a As Point = pntPoints(0), b As Point = pntPoints(1), c As Point = pntPoints(2)
+        Dim d As Double = 2 * (a.X * (b.Y - c.Y) + b.X * (c.Y - a.Y) + c.X * (a.Y - b.Y))
+        Me.pntCenter = New Point(((a.X ^ 2 + a.Y ^ 2) * (b.Y - c.Y) + (b.X ^ 2 + b.Y ^ 2) * (c.Y - a.Y) + (c.X ^ 2 + c.Y ^ 2) * (a.Y - b.Y)) / d, _
+                                 ((a.X ^ 2 + a.Y ^ 2) * (c.X - b.X) + (b.X ^ 2 + b.Y ^ 2) * (a.X - c.X) + (c.X ^ 2 + c.Y ^ 2) * (b.X - a.X)) / d)
     End Sub
     ''' <summary>
     ''' A circle of that centre and radius, given by three points on its circumference.
@@ -50,14 +55,14 @@ Public Class Circle
     End Property
     Public ReadOnly Property Radius() As Double
         Get
-            Return pntPoints(1).X - pntCenter.X
+            Return Math.Sqrt((pntPoints(1).X - pntCenter.X) ^ 2 + (pntPoints(1).Y - pntCenter.Y) ^ 2)
         End Get
     End Property
     Public Overrides Function ToPointData() As String
         Dim str As New System.Text.StringBuilder
         Dim pnt As Point
 
-        If IsNothing(Points) Then
+        If IsNothing(Points) OrElse Points.Length = 0 Then
             Return String.Empty
         End If
 
@@ -110,7 +115,7 @@ Public Class ComplexPolygon
     Public Sub New()
         MyBase.New()
         Me.colPolygons = New PolygonCollection
-        MyBase.SDO_GTYPE = 2004
+        MyBase.SDO_GTYPE = 2003
     End Sub
     Public Sub New(ByVal pntExteriorPolygon() As Point, ByVal pntInteriorPolygon() As Point)
         ' MyClass calls this class's own overload, which assigns the exterior and interior roles.
@@ -119,7 +124,7 @@ Public Class ComplexPolygon
     Public Sub New(ByVal plyExteriorPolygon As Polygon, ByVal plyInteriorPolygon As Polygon)
         MyBase.New()
         Me.colPolygons = New PolygonCollection
-        MyBase.SDO_GTYPE = 2004
+        MyBase.SDO_GTYPE = 2003
         With Me.colPolygons
             ' Order matters: ExteriorPolygon reads index 0 and InteriorPolygon reads index 1.
             .Add(plyExteriorPolygon)

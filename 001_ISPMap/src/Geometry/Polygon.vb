@@ -38,7 +38,7 @@ Public Class Polygon : Inherits ISPMap.Geometry.Shape
         Dim point As Geometry.Point
         Dim builder As New System.Text.StringBuilder()
 
-        If (IsNothing(Me.Points)) Then
+        If (IsNothing(Me.Points)) OrElse Me.Points.Length = 0 Then
             Return String.Empty
         End If
 
@@ -67,7 +67,7 @@ Public Class Polygon : Inherits ISPMap.Geometry.Shape
     ''' point.
     ''' </summary>
     Public Sub ClosePolygon()
-        If (Not IsClosed) AndAlso (pntPoints.Length > 1) Then
+        If (Not IsClosed) AndAlso (Not IsNothing(pntPoints)) AndAlso (pntPoints.Length > 1) Then
 
             Dim intTmp As Integer = pntPoints.Length
             ReDim Preserve pntPoints(intTmp)
@@ -77,8 +77,8 @@ Public Class Polygon : Inherits ISPMap.Geometry.Shape
 
     Public ReadOnly Property IsClosed() As Boolean
         Get
-            ' Fewer than two points never counts as closed.
-            If (pntPoints.Length > 1) Then
+            ' No points, or fewer than two, never counts as closed.
+            If (Not IsNothing(pntPoints)) AndAlso (pntPoints.Length > 1) Then
                 Return pntPoints(0).Equals(pntPoints(pntPoints.Length - 1))
             Else
                 Return False
