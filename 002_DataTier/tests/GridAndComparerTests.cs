@@ -28,6 +28,16 @@ namespace DataTier.Tests
         }
 
         [Fact]
+        public void GridGivesTheNeighboursWithinARadiusAroundTheExtentMinimum()
+        {
+            FarmFile farms = TestFiles.LoadFarms("1 -100000,-100000\n2 -99000,-100000\n3 100000,100000\n");
+            Farm[] all = farms.GetAllFarms();
+            GridFarmCollection grid = new GridFarmCollection(farms, 10, 10);
+
+            Assert.Equal(new[] { 1000.0 }, grid.GetNeighbours(all[0], 5000));
+        }
+
+        [Fact]
         public void ComparersOrderByKeyAsANumber()
         {
             FarmFile farms = TestFiles.LoadFarms("10 10,10 a\n9 20,20 b\n");

@@ -165,7 +165,7 @@ namespace DataTier
 			{
 				throw(new Exception(fe.Message));
 			}
-			catch(System.SystemException)
+			catch(System.SystemException se) when (se is IOException || se is UnauthorizedAccessException)
 			{
 				 throw new Exception("The application cannot access the files at this location. Please move the file to a location the logged on user can access.");
 				 

@@ -54,6 +54,11 @@ namespace DataTier
             Color highColour = Color.Empty;
             int idx = mStateCollection.GetHighestPriorityState(currentTimePeriod, ref highColour);
             BaseMapShape shape = GetSABaseMapShape();
+            foreach (BaseSymbol cleared in shape.Symbols)
+            {
+                cleared.Pen.Dispose();
+                cleared.Brush.Dispose();
+            }
             shape.Symbols.Clear();
             if (idx == -1 || idx > currentTimePeriod)
                 return;

@@ -71,8 +71,8 @@ namespace DataTier
 					throw(new Exception("Negative difference, check coordiante system"));
 
 				//determine the grid square number the flock should go into
-				int xi = Convert.ToInt32(x1 / _xstep) - 1;
-				int yi = Convert.ToInt32(y1 / _ystep) - 1;
+				int xi = Math.Min((int)Math.Floor(x1 / _xstep), xbins - 1);
+				int yi = Math.Min((int)Math.Floor(y1 / _ystep), ybins - 1);
 					
 				if(xi < 0 || xi > xbins || yi < 0 || yi > ybins)
 					throw(new Exception("Farm did not fall correctly into a gird"));
@@ -99,7 +99,7 @@ namespace DataTier
 			double yMin = y - radius;
 			double yMax = y + radius;
 
-			for(int i = 1 ; i < allWithinRadius.Length ; i++)
+			for(int i = 0 ; i < allWithinRadius.Length ; i++)
 			{
 				double tmpx = allWithinRadius[i].ISpatialObject.GetCentriod().X;
 				double tmpy = allWithinRadius[i].ISpatialObject.GetCentriod().Y;
@@ -145,7 +145,7 @@ namespace DataTier
 			Farm NN = null;
 
 			//set the nearesetDistance so when we start we'll always have a NN
-			nearestDist = Math.Pow(10, 11);
+			nearestDist = double.MaxValue;
 
 			for(int i = 0 ; i < allWithinRadius.Length ; i++)
 			{
@@ -180,12 +180,12 @@ namespace DataTier
 			int yii		= Convert.ToInt32(y1 / _ystep) - 1;
 
 
-			// Cell bounds use the same rounding and minus one as indexing, but from the raw
-			// coordinate rather than its offset from the minimum.
-			int xMin = Convert.ToInt32((x - radius) / _xstep) - 1;
-			int xMax = Convert.ToInt32((x + radius) / _xstep) - 1;
-			int yMin = Convert.ToInt32((y - radius) / _ystep) - 1;
-			int yMax = Convert.ToInt32((y + radius) / _ystep) - 1;
+			// Cell bounds use the same cell index as indexing, from the offsets of the radius
+			// bounds from the minimum.
+			int xMin = (int)Math.Floor((x1 - radius) / _xstep);
+			int xMax = (int)Math.Floor((x1 + radius) / _xstep);
+			int yMin = (int)Math.Floor((y1 - radius) / _ystep);
+			int yMax = (int)Math.Floor((y1 + radius) / _ystep);
 
 			ArrayList entities = new ArrayList();
 

@@ -72,9 +72,17 @@ namespace DataTier
             // A result of -1 means no state applies; otherwise the result is treated as the time
             // step of the winning state.
             int idx = this.mStateCollection.GetHighestPriorityState(currentTimePeriod, ref highColour);
-            // Clearing first keeps at most one symbol on the shape after this call.
+            // Clearing first keeps at most one symbol on the shape after this call; the cleared
+            // symbols' pens and brushes are released.
             if (this.mPointMapShape != null)
+            {
+                foreach (BaseSymbol symbol in this.mPointMapShape.Symbols)
+                {
+                    symbol.Pen.Dispose();
+                    symbol.Brush.Dispose();
+                }
                 this.mPointMapShape.Symbols.Clear();
+            }
             // No state applies, so the shape is left with no symbol.
             if (idx == -1)
             {

@@ -110,7 +110,7 @@ namespace ISPInputs
                     {
                         //both values are the same distance from value
                         if (Math.Abs(a.Second - value) == Math.Abs(b.Second - value))
-                            return (a.First < b.First) ? -1 : 1;
+                            return a.First.CompareTo(b.First);
 
                         return (Math.Abs(a.Second - value) < Math.Abs(b.Second - value)) ? -1 : 1;
                     }
