@@ -108,7 +108,7 @@ Public Class uc_Map
     End Sub
 
     Private Shared Function FarmMarker(ByVal farm As ISpatialObject, ByVal colour As Color, ByVal size As Single) As PointMapShape
-        Dim centre As DataTier.Point = farm.GetCentriod()
+        Dim centre As DataTier.Point = farm.GetCentroid()
         Dim marker As New PointMapShape(New MapSuite.Geometry.PointShape(centre.X, centre.Y))
         marker.Key = farm.Key.ToString()
         marker.Symbols.Add(New PointSymbol() With {.Style = PointStyleEnum.Circle, .Size = size, .Pen = New Pen(colour), .Brush = New SolidBrush(colour)})
@@ -191,7 +191,7 @@ Public Class uc_Map
         Dim layer As MapLayer = Map1.GetLayer(StatesLayer)
         layer.Shapes.Clear()
         For Each farm As ISpatialObject In SpecificStateFile.StateSymbols
-            farm.ActivateHighestProritySymbol(timePeriod)
+            farm.ActivateHighestPrioritySymbol(timePeriod)
             layer.Shapes.Add(farm.GetSABaseMapShape())
         Next
         Map1.Invalidate()
@@ -362,7 +362,7 @@ Public Class uc_Map
         Return Array.FindAll(mFarmFile.GetAllFarms(), _
             Function(farm)
                 If onlyShown AndAlso Not shown.Contains(farm.Key) Then Return False
-                Dim centre As DataTier.Point = farm.ISpatialObject.GetCentriod()
+                Dim centre As DataTier.Point = farm.ISpatialObject.GetCentroid()
                 Return MappingTools.PointIsWithinExtent(New Geometry.Point(centre.X, centre.Y), extent)
             End Function)
     End Function

@@ -26,8 +26,8 @@ namespace DataTier.Tests
             Assert.IsType<Polygon>(polygon);
             Assert.Same(all[1].ISpatialObject, polygon);
             Assert.Equal("9", polygon.GetSABaseMapShape().Key);
-            Assert.Equal(351000, polygon.GetCentriod().X, 6);
-            Assert.Equal(621000, polygon.GetCentriod().Y, 6);
+            Assert.Equal(351000, polygon.GetCentroid().X, 6);
+            Assert.Equal(621000, polygon.GetCentroid().Y, 6);
             Assert.Null(farms.GetFarmsSpatialObject(8));
         }
 

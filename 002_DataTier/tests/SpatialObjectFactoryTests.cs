@@ -13,8 +13,8 @@ namespace DataTier.Tests
 
             ISpatialObject polygon = SpatialObjectFactory.GetSpatialObject("0,0,4,0,4,4,0,4;10,10,12,10,12,12;;");
             Assert.IsType<Polygon>(polygon);
-            Assert.Equal(2, polygon.GetCentriod().X, 6);
-            Assert.Equal(2, polygon.GetCentriod().Y, 6);
+            Assert.Equal(2, polygon.GetCentroid().X, 6);
+            Assert.Equal(2, polygon.GetCentroid().Y, 6);
         }
 
         [Theory]

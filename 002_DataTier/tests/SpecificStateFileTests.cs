@@ -62,7 +62,7 @@ namespace DataTier.Tests
             farm.AddState("Detected", 3, Color.Blue, 5);
             BaseMapShape shape = farm.GetSABaseMapShape();
 
-            farm.ActivateHighestProritySymbol(2);
+            farm.ActivateHighestPrioritySymbol(2);
             Assert.Empty(shape.Symbols);
             AssertSymbol(farm, shape, 3, Color.Red, Color.Red);
             AssertSymbol(farm, shape, 4, Color.Red, Color.Transparent);
@@ -86,7 +86,7 @@ namespace DataTier.Tests
 
         private static void AssertSymbol(ISpatialObject farm, BaseMapShape shape, int timePeriod, Color pen, Color brush)
         {
-            farm.ActivateHighestProritySymbol(timePeriod);
+            farm.ActivateHighestPrioritySymbol(timePeriod);
             BaseSymbol symbol = Assert.Single(shape.Symbols);
             Assert.Equal(pen.ToArgb(), symbol.Pen.Color.ToArgb());
             Assert.Equal(brush.ToArgb(), ((SolidBrush)symbol.Brush).Color.ToArgb());

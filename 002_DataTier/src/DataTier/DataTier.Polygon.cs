@@ -49,7 +49,7 @@ namespace DataTier
         /// <summary>
         /// The winning state is drawn filled at its own time step and hollow after it.
         /// </summary>
-        public void ActivateHighestProritySymbol(int currentTimePeriod)
+        public void ActivateHighestPrioritySymbol(int currentTimePeriod)
         {
             Color highColour = Color.Empty;
             int idx = mStateCollection.GetHighestPriorityState(currentTimePeriod, ref highColour);
@@ -98,7 +98,7 @@ namespace DataTier
         /// <summary>
         /// The centre of the polygon's area; the mean of its vertices when the area is nil.
         /// </summary>
-        public Point GetCentriod()
+        public Point GetCentroid()
         {
             double area = 0.0, cx = 0.0, cy = 0.0;
             for (int i = 0; i < mX.Length; i++)

@@ -59,11 +59,11 @@ namespace DataTier
 			//index the flocks into their correlating grid square
 			for(int i = 0 ; i < flocks.Length ; i++)
 			{
-				//get centriod of the flock
-				double x = flocks[i].ISpatialObject.GetCentriod().X;
-				double y = flocks[i].ISpatialObject.GetCentriod().Y;
+				//get centroid of the flock
+				double x = flocks[i].ISpatialObject.GetCentroid().X;
+				double y = flocks[i].ISpatialObject.GetCentroid().Y;
 
-				//determine the difference (positive value) between the centriod and the xmin/ymin
+				//determine the difference (positive value) between the centroid and the xmin/ymin
 				double x1 = x - _xmin;
 				double y1 = y - _ymin;
 
@@ -85,8 +85,8 @@ namespace DataTier
 		//gets the neighbours of the given flock
 		public double[] GetNeighbours(Farm farm, double radius)
 		{
-            double x = farm.ISpatialObject.GetCentriod().X;
-			double y = farm.ISpatialObject.GetCentriod().Y;
+            double x = farm.ISpatialObject.GetCentroid().X;
+			double y = farm.ISpatialObject.GetCentroid().Y;
 
 			
 			Farm[] allWithinRadius = GetNeighbouringFarmsByRadius(farm, radius);
@@ -101,8 +101,8 @@ namespace DataTier
 
 			for(int i = 0 ; i < allWithinRadius.Length ; i++)
 			{
-				double tmpx = allWithinRadius[i].ISpatialObject.GetCentriod().X;
-				double tmpy = allWithinRadius[i].ISpatialObject.GetCentriod().Y;
+				double tmpx = allWithinRadius[i].ISpatialObject.GetCentroid().X;
+				double tmpy = allWithinRadius[i].ISpatialObject.GetCentroid().Y;
 
 				// A bounding-box test cheaply discards farms before the squared distance is
 				// computed.
@@ -124,8 +124,8 @@ namespace DataTier
 		//gets the neighbours of the given flock
 		public void GetNearestNeighbour(Farm farm)
 		{
-            double x = farm.ISpatialObject.GetCentriod().X;
-            double y = farm.ISpatialObject.GetCentriod().Y;
+            double x = farm.ISpatialObject.GetCentroid().X;
+            double y = farm.ISpatialObject.GetCentroid().Y;
 
 			
 			Farm[] allWithinRadius = new Farm[0];
@@ -152,7 +152,7 @@ namespace DataTier
 				//calculate the distance
 				if( allWithinRadius[i] != null && allWithinRadius[i].Key != farm.Key)
 				{
-					currentDist = Math.Pow(x - allWithinRadius[i].ISpatialObject.GetCentriod().X, 2) + Math.Pow(y - allWithinRadius[i].ISpatialObject.GetCentriod().Y, 2);
+					currentDist = Math.Pow(x - allWithinRadius[i].ISpatialObject.GetCentroid().X, 2) + Math.Pow(y - allWithinRadius[i].ISpatialObject.GetCentroid().Y, 2);
 	
 					if(currentDist < nearestDist)
 					{
@@ -169,8 +169,8 @@ namespace DataTier
 
 		protected Farm[] GetNeighbouringFarmsByRadius(Farm farm, double radius)
 		{
-            double x = farm.ISpatialObject.GetCentriod().X;
-            double y = farm.ISpatialObject.GetCentriod().Y;
+            double x = farm.ISpatialObject.GetCentroid().X;
+            double y = farm.ISpatialObject.GetCentroid().Y;
 
 			double x1 = x - _xmin;
 			double y1 = y - _ymin;
@@ -221,8 +221,8 @@ namespace DataTier
 		{
 			for(int i = 0 ; i < farms.Length ; i++)
 			{
-                double x = farms[i].ISpatialObject.GetCentriod().X;
-                double y = farms[i].ISpatialObject.GetCentriod().Y;
+                double x = farms[i].ISpatialObject.GetCentroid().X;
+                double y = farms[i].ISpatialObject.GetCentroid().Y;
 				if(x < _xmin)
 					_xmin = x;
 				else if(x > _xmax)

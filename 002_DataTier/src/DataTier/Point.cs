@@ -61,12 +61,12 @@ namespace DataTier
             return this.mPointShape;
         }
 
-        public Point GetCentriod()
+        public Point GetCentroid()
         {
             return this;
         }
 
-        public void ActivateHighestProritySymbol(int currentTimePeriod)
+        public void ActivateHighestPrioritySymbol(int currentTimePeriod)
         {
             Color highColour=Color.Empty;
             // A result of -1 means no state applies; otherwise the result is treated as the time
@@ -214,7 +214,7 @@ namespace DataTier
 		}
 
         /// <summary>
-        /// Returns the same cached shape that ActivateHighestProritySymbol puts symbols on, so the
+        /// Returns the same cached shape that ActivateHighestPrioritySymbol puts symbols on, so the
         /// map sees later symbol changes.
         /// </summary>
         public MapSuite.BaseMapShape GetSABaseMapShape()
