@@ -10,10 +10,10 @@ namespace DataTier
 	/// </summary>
 	public class MovementFile
 	{
-		private const int INITALCAPACITY = 100000;
+		private const int INITIAL_CAPACITY = 100000;
 		private string movementFileName;
 		private Regex mregSpace = new Regex(" ",RegexOptions.Compiled);
-		private Hashtable mhstMovementFile = new Hashtable(INITALCAPACITY);
+		private Hashtable mhstMovementFile = new Hashtable(INITIAL_CAPACITY);
 		/// <summary>
 		/// Starts at 1, so MaximumTimePeriod never reports less than 1 even if every time is lower.
 		/// </summary>

@@ -21,32 +21,32 @@ namespace DataTier
 		{
 			// Strings shorter than five characters are rejected before any splitting, so a single
 			// point needs at least "x,y" plus more digits.
-			int mystringLen = coordinates.Length;
+			int length = coordinates.Length;
 
-			if(mystringLen < 5)
+			if(length < 5)
 				throw(new FormatException("Coordinate string is invalid!"));
 
 			// A trailing ";;" is stripped so the split below does not yield an empty final ring.
-			if(coordinates.Substring(mystringLen - 2, 2) == ";;"){
-				coordinates = coordinates.Substring(0, mystringLen - 2);
+			if(coordinates.Substring(length - 2, 2) == ";;"){
+				coordinates = coordinates.Substring(0, length - 2);
 			}
 
 			// Only the first ring is used; any further rings after ';' are ignored.
-			string[] points = mregRings.Split(coordinates);
-			string[] test = mregComma.Split(points[0]);
-			if((test.Length % 2) != 0)
+			string[] rings = mregRings.Split(coordinates);
+			string[] ordinates = mregComma.Split(rings[0]);
+			if((ordinates.Length % 2) != 0)
 			{
 				throw(new FormatException("Coordinate string containes an odd number of points"));
 			}
 
 			// Exactly two values make a point; four or more make a polygon.
-			if(test.Length == 2)
+			if(ordinates.Length == 2)
 			{
-                return new Point(test);
+                return new Point(ordinates);
 			}
 			else
 			{
-                return new DataTier.Polygon (test);
+                return new DataTier.Polygon (ordinates);
 			}
 		}
 	

@@ -8,7 +8,7 @@ namespace DataTier
     {
         private Color mColour;
         private string mZoneName;
-        private ISpatialObject mISpatail = null;
+        private ISpatialObject mSpatialObject = null;
 
         public ZoneFile(string fileName, string zoneName, Color colour) : base(fileName)
         {
@@ -21,15 +21,15 @@ namespace DataTier
         /// </summary>
         protected override void ParseLine(string line)
         {
-            mISpatail = SpatialObjectFactory.GetSpatialObject(line);
+            mSpatialObject = SpatialObjectFactory.GetSpatialObject(line);
             // Every zone shape gets its zone name as a state with priority 1.
-            mISpatail.AddState(mZoneName, 1, mColour);
+            mSpatialObject.AddState(mZoneName, 1, mColour);
         }
 
         public MapSuite.BaseMapShape GetSABaseMapShape
         {
             // Throws if read before any line has been parsed, since the shape is still null.
-            get { return mISpatail.GetSABaseMapShape(); }
+            get { return mSpatialObject.GetSABaseMapShape(); }
         }
 
         public string ZoneName

@@ -12,8 +12,8 @@ namespace ISPInputs
 		/// </summary>
 		private IterationExaminer(string ipFileName)
 		{
-			InfectedFile makiedID = new InfectedFile(ipFileName);
-			makiedID.LoadFile();
+			InfectedFile infectedFile = new InfectedFile(ipFileName);
+			infectedFile.LoadFile();
 		}		
 	}
 }
