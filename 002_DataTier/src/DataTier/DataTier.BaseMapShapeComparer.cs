@@ -20,8 +20,8 @@ namespace DataTier
 		public int Compare(object x, object y)
 		{
 			//calculate difference between IDs
-			int x1 = Convert.ToInt32(((MapSuite.GeneralBase)(x as MapSuite.BaseMapShape)).Key);
-			int y1 = Convert.ToInt32(((MapSuite.GeneralBase)(y as MapSuite.BaseMapShape)).Key);
+			int x1 = Convert.ToInt32((x as BaseMapShape).Key);
+			int y1 = Convert.ToInt32((y as BaseMapShape).Key);
 			
 			return x1 - y1;
 		}

@@ -27,11 +27,11 @@ namespace DataTier
 		/// </summary>
 		public Movement(int MovementId, int sourceId, Point source, int destinationId, Point destination)
 		{
-			mMovementID     = (MovementId);
-			mSourceID 		= (sourceId);
-			mSource 		= (source);
-			mDestinationID 	= (destinationId);
-			mDestination 	= (destination);
+			mMovementID     = MovementId;
+			mSourceID 		= sourceId;
+			mSource 		= source;
+			mDestinationID 	= destinationId;
+			mDestination 	= destination;
 		}
 
 		public int Key{

@@ -99,7 +99,7 @@ namespace DataTier
                 // keyed by the farm key as text.
                 if (this.mPointMapShape == null)
                 {
-                    this.mPointMapShape = new PointMapShape((BasePointShape) new PointShape(this.mX, this.mY));
+                    this.mPointMapShape = new PointMapShape(new PointShape(this.mX, this.mY));
                     this.mPointMapShape.Key = this.mKey.ToString();
                 }
                 // The winning state at the current step is drawn filled. At an earlier step it is
@@ -221,7 +221,7 @@ namespace DataTier
         {
             if (this.mPointMapShape == null)
             {
-                this.mPointMapShape = new PointMapShape((BasePointShape)new PointShape(this.mX, this.mY));
+                this.mPointMapShape = new PointMapShape(new PointShape(this.mX, this.mY));
                 this.mPointMapShape.Key = this.mKey.ToString();
             }
             return this.mPointMapShape;
