@@ -163,30 +163,30 @@ Public Class Main
 
     Private Sub lnkMovementFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkMovementFile.Click
         Cursor = Cursors.WaitCursor
-        LoadSlectedSpecificStateFile(Enums.enmFileOptions.Movement, e)
+        LoadSelectedSpecificStateFile(Enums.enmFileOptions.Movement, e)
         Uc_Map1.DisplayAllMovements(Integer.Parse(tbxIteration.Text))
         Cursor = Cursors.Default
     End Sub
 
     Private Sub lnkInfectionFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkInfectionFile.Click
         Cursor = Cursors.WaitCursor
-        LoadSlectedSpecificStateFile(Enums.enmFileOptions.Infected, e)
+        LoadSelectedSpecificStateFile(Enums.enmFileOptions.Infected, e)
         Cursor = Cursors.Default
     End Sub
 
     Private Sub lnkVacinationFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkVacinationFile.Click
         Cursor = Cursors.WaitCursor
-        LoadSlectedSpecificStateFile(Enums.enmFileOptions.Vaccinated, e)
+        LoadSelectedSpecificStateFile(Enums.enmFileOptions.Vaccinated, e)
         Cursor = Cursors.Default
     End Sub
 
     Private Sub lnkDepopulationFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkDepopulationFile.Click
-        LoadSlectedSpecificStateFile(Enums.enmFileOptions.Depopulated, e)
+        LoadSelectedSpecificStateFile(Enums.enmFileOptions.Depopulated, e)
         Cursor = Cursors.Default
     End Sub
     Private Sub lnkDetectionFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkDetectionFile.Click
         Cursor = Cursors.WaitCursor
-        LoadSlectedSpecificStateFile(Enums.enmFileOptions.Detected, e)
+        LoadSelectedSpecificStateFile(Enums.enmFileOptions.Detected, e)
         Cursor = Cursors.Default
     End Sub
 
@@ -194,7 +194,7 @@ Public Class Main
     ''' Loads one result file of the given type into the map and adds a layer item for it. Parse and
     ''' load failures are caught and shown to the user.
     ''' </summary>
-    Private Sub LoadSlectedSpecificStateFile(ByVal enmFileType As Enums.enmFileOptions, ByVal e As System.EventArgs)
+    Private Sub LoadSelectedSpecificStateFile(ByVal enmFileType As Enums.enmFileOptions, ByVal e As System.EventArgs)
 
         Dim strFileFilter, strFileName, strTitle As String
         Dim iteration As Integer
@@ -339,7 +339,7 @@ Public Class Main
         If Not blnChecked Then
             RemoveSelectedStateFileFromSelectedStates(lvMapLayers.Items.Item(e.Index).Tag)
         Else
-            AddSelectedStateFileFromSelectedStates(lvMapLayers.Items.Item(e.Index).Tag)
+            AddSelectedStateFileToSelectedStates(lvMapLayers.Items.Item(e.Index).Tag)
         End If
 
         DrawSelectedStates()
@@ -355,7 +355,7 @@ Public Class Main
             'determine if item is a state file.
             If TypeOf item.Tag Is DataTier.SpecificStateFile Then
                 If item.Checked Then
-                    AddSelectedStateFileFromSelectedStates(item.Tag)
+                    AddSelectedStateFileToSelectedStates(item.Tag)
                 Else
                     RemoveSelectedStateFileFromSelectedStates(item.Tag)
                 End If
@@ -380,7 +380,7 @@ Public Class Main
 
     'adds the state name of a selected state file
     'to the list of selected states
-    Private Sub AddSelectedStateFileFromSelectedStates(ByVal tag As Object)
+    Private Sub AddSelectedStateFileToSelectedStates(ByVal tag As Object)
         Dim index As Integer
 
         Dim objState As DataTier.SpecificStateFile = CType(tag, DataTier.SpecificStateFile)
@@ -492,7 +492,7 @@ Public Class Main
     End Sub
 
     Private Sub btnGetNearestN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Uc_Map1.GetNearestNeighours()
+        Uc_Map1.GetNearestNeighbours()
     End Sub
 
     Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
@@ -503,9 +503,9 @@ Public Class Main
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearSearchPlottedFarms.Click
+    Private Sub btnClearSearchPlottedFarms_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearSearchPlottedFarms.Click
 
-        Uc_Map1.ClearSearchPlotFamrs()
+        Uc_Map1.ClearSearchPlotFarms()
 
     End Sub
 

@@ -36,7 +36,6 @@ Public Class StatisticsForm
         lvwIterations.Columns.Clear()
         lvwIterations.Columns.Add("Iteration", 60, HorizontalAlignment.Center)
         lvwIterations.Columns.Add("Total IPs", 100, HorizontalAlignment.Left)
-        Dim colCountBefore As Integer = lvwIterations.Columns.Count
         Dim i As Integer
         ' Detaching the handler keeps the rebuild and the reset to -1 from running a sort before
         ' any file has loaded iterationValues.
@@ -161,18 +160,18 @@ Public Class StatisticsForm
     End Sub
 
     Private Sub cboSelectedFile_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSelectedFile.SelectedIndexChanged
-        Dim inFMap As InfectedFile
-        Dim infectedFile As String
+        Dim infected As InfectedFile
+        Dim infectedFileName As String
 
         If cboSelectedFile.SelectedItem Is Nothing Then
             Exit Sub
         End If
 
         ' The combo text is the key into selectedStateFiles.
-        infectedFile = selectedStateFiles.Item(cboSelectedFile.SelectedItem.ToString)
-        inFMap = New InfectedFile(infectedFile)
-        inFMap.LoadFile()
-        Me.iterationValues = inFMap.IterationValues
+        infectedFileName = selectedStateFiles.Item(cboSelectedFile.SelectedItem.ToString)
+        infected = New InfectedFile(infectedFileName)
+        infected.LoadFile()
+        Me.iterationValues = infected.IterationValues
         lbxStatistic.Enabled = True
         lvwIterations.Enabled = True
 

@@ -125,7 +125,7 @@ Public Class uc_Map
         Map1.Invalidate()
     End Sub
 
-    Public Sub ClearSearchPlotFamrs()
+    Public Sub ClearSearchPlotFarms()
         Map1.GetLayer(SearchLayer).Shapes.Clear()
         Map1.Invalidate()
     End Sub
@@ -133,7 +133,7 @@ Public Class uc_Map
     ''' <summary>
     ''' Gives every farm of the farm file its nearest neighbour.
     ''' </summary>
-    Public Sub GetNearestNeighours()
+    Public Sub GetNearestNeighbours()
         Dim grid As New GridFarmCollection(mFarmFile, 10, 10)
         For Each farm As DataTier.Farm In mFarmFile.GetAllFarms()
             grid.GetNearestNeighbour(farm)

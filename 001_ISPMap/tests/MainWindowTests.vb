@@ -150,7 +150,7 @@ Public Class MainWindowTests
         Click(main, "btnSearch_Click")
         Dim found As MapSuite.PointMapShape = DirectCast(ExampleFiles.Layer(main, "Search").Shapes.Single(), MapSuite.PointMapShape)
         Assert.Equal(351500, found.Shape.X, 6)
-        Click(main, "Button1_Click")
+        Click(main, "btnClearSearchPlottedFarms_Click")
         Assert.Empty(ExampleFiles.Layer(main, "Search").Shapes)
         main.tbxFindFarm.Text = "six"
         Click(main, "btnSearch_Click")

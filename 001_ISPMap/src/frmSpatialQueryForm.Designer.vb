@@ -1,4 +1,4 @@
-Partial Class frmSptailQueryForm
+Partial Class frmSpatialQueryForm
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -67,12 +67,12 @@ Partial Class frmSptailQueryForm
         Me.Label1.TabIndex = 2
         Me.Label1.Text = "Query agaist:"
         '
-        'frmSptailQueryForm
+        'frmSpatialQueryForm
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(464, 220)
         Me.Controls.Add(Me.gbxFarmFilter)
-        Me.Name = "frmSptailQueryForm"
+        Me.Name = "frmSpatialQueryForm"
         Me.Text = "Sptail Query Form"
         Me.gbxFarmFilter.ResumeLayout(False)
         Me.ResumeLayout(False)

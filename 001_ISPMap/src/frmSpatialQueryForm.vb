@@ -1,4 +1,4 @@
-Public Class frmSptailQueryForm
+Public Class frmSpatialQueryForm
 
     ''' <summary>
     ''' The radio buttons are built with neither one checked, so the form opens with no filter
