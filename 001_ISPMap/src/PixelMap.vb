@@ -34,13 +34,11 @@ Public Class MappingTools
     ''' </summary>
     ''' <returns>MapSuite PointR object</returns>
     Public Shared Function ConvertPoint(ByVal pt As Geometry.Point) As MapSuite.Geometry.PointR
-        Dim MSPnt As New MapSuite.Geometry.PointR(pt.X, pt.Y)
-        Return MSPnt
+        Return New MapSuite.Geometry.PointR(pt.X, pt.Y)
     End Function
 
     Public Shared Function ConvertPoint(ByVal pt As MapSuite.Geometry.PointR) As ISPMap.Geometry.Point
-        Dim ISPnt As New Geometry.Point(pt.X, pt.Y)
-        Return ISPnt
+        Return New Geometry.Point(pt.X, pt.Y)
     End Function
 
     ''' <summary>
@@ -49,8 +47,7 @@ Public Class MappingTools
     Public Shared Function ConvertExtent(ByVal ext As Geometry.Extent) As MapSuite.Geometry.RectangleR
         Dim upLeft As New MapSuite.Geometry.PointR(ext.X1, ext.Y1)
         Dim lowRight As New MapSuite.Geometry.PointR(ext.X2, ext.Y2)
-        Dim mExt As New MapSuite.Geometry.RectangleR(upLeft, lowRight)
-        Return mExt
+        Return New MapSuite.Geometry.RectangleR(upLeft, lowRight)
     End Function
 
     ''' <summary>
@@ -106,17 +103,14 @@ Public Class MappingTools
         If TypeOf (shape) Is MapSuite.Geometry.Polygon Then
             Dim poly As MapSuite.Geometry.Polygon = DirectCast(shape, MapSuite.Geometry.Polygon)
             If poly.Parts.Count > 1 Then
-                Dim cplPolygon As Geometry.ComplexPolygon = ConvertComplexPolygon(poly)
-                Return cplPolygon
+                Return ConvertComplexPolygon(poly)
             Else
                 Return ConvertPolygon(poly)
             End If
         ElseIf TypeOf (shape) Is MapSuite.Geometry.StraightRectangle Then
-            Dim rect = ConvertRectangle(DirectCast(shape, MapSuite.Geometry.StraightRectangle))
-            Return rect
+            Return ConvertRectangle(DirectCast(shape, MapSuite.Geometry.StraightRectangle))
         ElseIf TypeOf (shape) Is MapSuite.Geometry.Ellipse Then
-            Dim circle As Geometry.Circle = ConvertCircle(DirectCast(shape, MapSuite.Geometry.Ellipse))
-            Return circle
+            Return ConvertCircle(DirectCast(shape, MapSuite.Geometry.Ellipse))
         End If
 
         'Shouldn't reach here
@@ -149,17 +143,14 @@ Public Class MappingTools
         mPolygon.RingType = MapSuite.Geometry.RingTypeEnum.Exterior
         mPolygon.RingOrder = MapSuite.Geometry.RingOrderEnum.Clockwise
 
-        Dim pnt As Geometry.Point
         ' Stops one short so the repeated closing point is dropped, e.g. A,B,C,A gives A,B,C. The
         ' ring must already be closed (see ClosePolygon), or its last real vertex is lost.
         For t As Integer = 0 To poly.Points.Length - 2
-            pnt = poly.Points(t)
-            mPolygon.Points.Add(ConvertPointShape(pnt))
+            mPolygon.Points.Add(ConvertPointShape(poly.Points(t)))
         Next
 
         parts.Add(mPolygon)
-        Dim newPoly As New MapSuite.Geometry.Polygon(parts)
-        Return newPoly
+        Return New MapSuite.Geometry.Polygon(parts)
     End Function
     ''' <summary>
     ''' Converts ISPMap ComplexPolygon to mapsuite polygon 
@@ -177,8 +168,7 @@ Public Class MappingTools
                 mPolygon.RingOrder = MapSuite.Geometry.RingOrderEnum.Counterclockwise ' 0
 
                 For t As Integer = 1 To poly.Points.Length - 1
-                    Dim pnt = poly.Points(t)
-                    mPolygon.Points.Add(ConvertPointShape(pnt))
+                    mPolygon.Points.Add(ConvertPointShape(poly.Points(t)))
                 Next
 
             Else
@@ -186,14 +176,12 @@ Public Class MappingTools
                 mPolygon.RingOrder = MapSuite.Geometry.RingOrderEnum.Clockwise ' 1
 
                 For t As Integer = 0 To poly.Points.Length - 2
-                    Dim pnt = poly.Points(t)
-                    mPolygon.Points.Add(ConvertPointShape(pnt))
+                    mPolygon.Points.Add(ConvertPointShape(poly.Points(t)))
                 Next
             End If
             parts.Add(mPolygon)
         Next
-        Dim newCPoly As New MapSuite.Geometry.Polygon(parts)
-        Return newCPoly
+        Return New MapSuite.Geometry.Polygon(parts)
     End Function
 
     ''' <summary>
@@ -297,8 +285,7 @@ Public Class PixelMap
         Try
             ' Parse also accepts any integer string, so "7" yields an undefined MapScale with
             ' value 7. Name matching is case-sensitive.
-            Dim intValue As Object = [Enum].Parse(GetType(MapScale), strValue)
-            Value = CType(intValue, MapScale)
+            Value = CType([Enum].Parse(GetType(MapScale), strValue), MapScale)
         Catch ex As Exception
         End Try
         Return Value
@@ -311,8 +298,7 @@ Public Class PixelMap
         ' swallowed.
         Dim Value As MapFormat = MapFormat.TIF
         Try
-            Dim intValue As Object = [Enum].Parse(GetType(MapFormat), strValue)
-            Value = CType(intValue, MapFormat)
+            Value = CType([Enum].Parse(GetType(MapFormat), strValue), MapFormat)
         Catch ex As Exception
         End Try
         Return Value

@@ -219,17 +219,17 @@ Public Class WorldFile
         ' Append formats each Double with the current culture, the same culture FromFile uses
         ' to parse it back.
         strVersion.Append(Me.Hx)
-        strVersion.Append(Chr(13) & Chr(10))
+        strVersion.Append(vbCrLf)
         strVersion.Append(Me.Rx)
-        strVersion.Append(Chr(13) & Chr(10))
+        strVersion.Append(vbCrLf)
         strVersion.Append(Me.Ry)
-        strVersion.Append(Chr(13) & Chr(10))
+        strVersion.Append(vbCrLf)
         strVersion.Append(Me.Hy)
-        strVersion.Append(Chr(13) & Chr(10))
+        strVersion.Append(vbCrLf)
         strVersion.Append(Me.X1)
-        strVersion.Append(Chr(13) & Chr(10))
+        strVersion.Append(vbCrLf)
         strVersion.Append(Me.Y1)
-        strVersion.Append(Chr(13) & Chr(10))
+        strVersion.Append(vbCrLf)
 
         Return strVersion.ToString
     End Function
