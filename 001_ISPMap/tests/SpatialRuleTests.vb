@@ -1,8 +1,8 @@
 Imports MapSuite.Geometry
 
 ''' <summary>
-''' A rectangle selected on the map (issue "Area selection on the map"): what each spatial rule
-''' does with it, and the Farm Information window it opens.
+''' A rectangle selected on the map: what each spatial rule does with it, and the Farm
+''' Information window it opens.
 ''' </summary>
 Public Class SpatialRuleTests
 
