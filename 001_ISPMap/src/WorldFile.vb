@@ -17,7 +17,7 @@ Public Class WorldFile
     ''' name "Tiff" gives "tfw"; names shorter than three characters make Chars(2) throw.
     ''' </summary>
     Public Function GetFileExtension(ByVal format As PixelMap.MapFormat) As String
-        Return (CStr(format.ToString.Chars(0)) & CStr(format.ToString.Chars(2)) & "w").ToLower()
+        Return (format.ToString.Chars(0) & format.ToString.Chars(2) & "w").ToLower()
     End Function
 #Region "Properties"
     ''' <summary>
