@@ -69,10 +69,10 @@ namespace DataTier
 				
 				// The file line number becomes the movement key, and the movement ID from the file
 				// is stored as the source ID.
-				Movement Movement = new Movement(index, movementID, new Point(SourceX, SourceY), destinationID, new Point(DestinationX, DestinationY));
+				Movement movement = new Movement(index, movementID, new Point(SourceX, SourceY), destinationID, new Point(DestinationX, DestinationY));
 				// A duplicate key is skipped, so the first occurrence wins.
-				if(!(this.mhstMovementFile.ContainsKey(Movement.Key)))
-					mhstMovementFile.Add(Movement.Key, Movement);
+				if(!(this.mhstMovementFile.ContainsKey(movement.Key)))
+					mhstMovementFile.Add(movement.Key, movement);
 			}
 			catch(Exception e)
 			{
